@@ -214,6 +214,9 @@ Public Class clsOrdList
             MatrOrigFileNumb(1) = FreeFile()
             FileOpen(MatrOrigFileNumb(1), MatrOrig(gbMatrice), OpenMode.Random, OpenAccess.Read, OpenShare.Shared, -1)
 
+            ' The old source is deleted before it is written again, so its last records cannot stay
+            ' past the end of a shorter new last record.
+            Kill(MatrOrig(gbCopia))
             FileCopia = FreeFile()
             FileOpen(FileCopia, MatrOrig(gbCopia), OpenMode.Random, OpenAccess.Write, , -1)
         Loop
@@ -260,6 +263,7 @@ Public Class clsOrdList
             FileGet(LineInput1, stringa1, -1) ' Il record successivo (record -1)
             PrintLine(LineX, stringa1)
         Loop
+        MaxLoc = Loc(LineInput1)
 
         FileClose(LineX)
         FileClose(LineInput1)
