@@ -58,8 +58,8 @@ Public Class clsCodifica4096
         Exit Function
       End If
     Next
-    ' Returns 0 when no pair matches. Is4096Cif relies on that 0.
-    Debugger.Break()
+    ' Returns 0 when no pair matches. Is4096Cif relies on that 0. It stops only under a debugger.
+    If Debugger.IsAttached Then Debugger.Break()
   End Function
   Public Function Is4096Cif(ByVal D4096Cif As String) As Boolean
     If Get4096Index(D4096Cif) = 0 Then Exit Function
@@ -136,7 +136,7 @@ Public Class clsCodifica4096
         nNumero = DecValue
         ' Zero yields an empty string, not "0". E.g. 6 gives "110".
         Do Until nNumero = 0
-            nFix = Fix(nNumero / 2)
+            nFix = nNumero \ 2UL
             nResto = nNumero - nFix * 2
             ' LTrim drops the leading space that Str puts before non-negative numbers.
             ir4t = LTrim(Str(nResto))
@@ -153,7 +153,7 @@ Public Class clsCodifica4096
             ' Each character counts as its code minus 48, so only "0" and "1" act as binary
             ' digits. Empty text returns 0.
             ir4 = Asc(Mid(BinStr, ir3, 1)) - 48
-            BinDec = BinDec + ir4 * (2 ^ (ir5 - ir3))
+            BinDec = BinDec + ir4 * CULng(2 ^ (ir5 - ir3))
         Next
         Exit Function
     End Function

@@ -13,6 +13,8 @@ Public Class TestClassi
         Assert.Equal("--", c.VisCode(0))
         Assert.Equal("110", c.DecBin(6))
         Assert.Equal(6UL, c.BinDec("110"))
+        Assert.Equal(New String("1"c, 64), c.DecBin(ULong.MaxValue))
+        Assert.Equal(ULong.MaxValue, c.BinDec(New String("1"c, 64)))
     End Sub
 
     <Fact>
