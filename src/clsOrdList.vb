@@ -73,8 +73,8 @@ Public Class clsOrdList
         Dim n As Long
         IsOrdinate = True
         For n = 1 To gbNumElem - 1
-            ' Values are compared as strings, under the file's Option Compare setting.
-            If gbMatrOrd(gbMatrice, n).Stringa > gbMatrOrd(gbMatrice, n + 1).Stringa Then
+            ' Items hold numbers as text, so they are compared as numbers through Item.
+            If Item(n) > Item(n + 1) Then
                 IsOrdinate = False
                 Exit For
             End If
@@ -118,6 +118,7 @@ Public Class clsOrdList
         '**Modifica completata; cambiato modo apertura file d'appoggio.
         Dim FileCopia As Integer
         FileCopia = FreeFile()
+        IO.File.Delete(MatrOrig(gbCopia))
         FileOpen(FileCopia, MatrOrig(gbCopia), OpenMode.Random, OpenAccess.Write, , -1)
 
         Do
@@ -127,7 +128,8 @@ Public Class clsOrdList
             ' records into pairs.
             Salto = 2 ^ NumOfElem
             RaiseEvent Salto(NumOfElem)
-            For ind_sx = 1 To gbNumElem Step Salto
+            ' An empty list still takes one block, whose missing right half ends the sort.
+            For ind_sx = 1 To Math.Max(gbNumElem, 1) Step Salto
                 ind_sx_temp = ind_sx
                 ' With Salto 8 and ind_sx 9, the left run is 9..12 and the right run is 13..16,
                 ' capped at gbNumElem.
@@ -143,6 +145,8 @@ Public Class clsOrdList
                         FileClose(MatrOrigFileNumb(0))
                         FileClose(MatrOrigFileNumb(1))
                         FileClose(FileCopia)
+                        ' The result of an earlier sort is replaced.
+                        IO.File.Delete(PathNomeFileRndFinale)
                         Rename(MatrOrig(gbMatrice), PathNomeFileRndFinale)
                         Exit Do
                     End If
@@ -232,6 +236,8 @@ Public Class clsOrdList
         FileOpen(ContaFileX, PathNomeFileSeq, OpenMode.Input, OpenAccess.Read, OpenShare.Default, -1)
 
         LineX = FreeFile()
+        ' A Random open does not truncate, so a longer file from an earlier run is deleted first.
+        IO.File.Delete(PathNomeFileRnd)
         ' RecordLength -1 keeps the default record length, so each line must fit in one record.
         FileOpen(LineX, PathNomeFileRnd, OpenMode.Random, OpenAccess.Write, OpenShare.Default, -1)
 

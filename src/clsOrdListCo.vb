@@ -85,7 +85,8 @@ Public Class clsOrdListCo
             Salt += 1
             Dim SizeS As Long = 2 ^ Salt
             RaiseEvent Salto(Salt)
-            For Inizio As Long = 1 To gbNumElem Step SizeS
+            ' An empty list still takes one block, whose missing second run ends the sort.
+            For Inizio As Long = 1 To Math.Max(gbNumElem, 1) Step SizeS
                 Dim Inizio2 As Long = Inizio
                 ' SizeS is a power of two of at least 2, so halving it is exact. For example, with
                 ' Salt=1 and Inizio=3, InizioS=4, FineP=3 and FineS=4.

@@ -53,6 +53,14 @@ Public Class TestClassi
         Assert.Equal(5L, o.CreaFileSequenziale("C:\Users\Utente\Documents\Finale.rnd"))
         Assert.Equal({"fico", "mela", "mela", "pera", "uva"}, File.ReadAllLines("C:\Users\Utente\Documents\Finale.txt"))
         Assert.Equal(o.NumeroDiSalti(), passi)
+        ' A later, shorter run, with the old work file and Finale.rnd still in place, then an empty one.
+        o.CreaFileRandom()
+        For Each righe In {({"kiwi"}), New String() {}}
+            File.WriteAllLines("C:\Users\Utente\Documents\x.txt", righe)
+            o.NumOfItems(o.CreaFileRandom())
+            o.Sort()
+            Assert.Equal(CLng(righe.Length), o.CreaFileSequenziale("C:\Users\Utente\Documents\Finale.rnd"))
+        Next
     End Sub
 
     <Fact>
@@ -70,6 +78,8 @@ Public Class TestClassi
         Assert.True(o.IsOrdinate())
         Assert.Equal(21L, o.SommaCo())
         Assert.Equal(o.NumeroDiSalti(), passi)
+        o.NumOfItems(0)
+        o.Sort()
         o.NumOfItems(50)
         o.RandomItems(2, 4)
         Assert.All(Enumerable.Range(1, 50), Sub(i) Assert.InRange(o.Co(i), 2L, 4L))
