@@ -148,9 +148,9 @@ Public Class frmContaParole
 
             conteggio = conteggio + 1
             stringa = LineInput(filenumber)
-            ' The bar's Maximum is the line count taken when the source was picked, and Value may
-            ' not exceed it, so the file must not grow between picking and generating.
-            ProgressBar1.Value = CInt(conteggio)
+            ' The bar's Maximum is the line count taken when the source was picked; lines added
+            ' since then keep the bar full.
+            ProgressBar1.Value = Math.Min(CInt(conteggio), ProgressBar1.Maximum)
             If (conteggio Mod 100 = 0) Then
                 ' This is the only point where the Interrompi click and other events are handled,
                 ' so a stop request is seen within at most 100 lines.
@@ -196,23 +196,26 @@ Public Class frmContaParole
         ' per il momento niente ordinamento per occorrenze. . .
         ' intanto faccio la stampa del file
         filenumber = FreeFile()
-        FileOpen(filenumber, txtFileDestinazione.Text, OpenMode.Output, OpenAccess.Write)
+        ' Finally gives the buttons back even when the destination cannot be written.
+        Try
+            FileOpen(filenumber, txtFileDestinazione.Text, OpenMode.Output, OpenAccess.Write)
 
-        For j = 1 To CInt(objInCoOrd.Count)
-            ' Pads each word to the longest length, e.g. longest 5: "casa" & 4 spaces, cut to 5 =
-            ' "casa ".
-            PrintLine(filenumber, Str(j) & vbTab & Strings.Left(LCase(objInCoOrd.GetItem(j).Stringa) & Space(LunghezzaMaggioreStringa - 1), LunghezzaMaggioreStringa) & vbTab & objInCoOrd.GetItem(j).Occorrenze)
-        Next
-        ' Chr(13) plus PrintLine's own line end sets the total apart from the list.
-        PrintLine(filenumber, Chr(13))
-        PrintLine(filenumber, "Numero di parole totali: " & conteggio2)
-        FileClose(filenumber)
-
-        btnFileSorgente.Enabled = True
-        btnFileDestinazione.Enabled = True
-        btnGeneraFile.Enabled = True
-        btnInterrompi.Enabled = False
-        Me.ControlBox = True
+            For j = 1 To CInt(objInCoOrd.Count)
+                ' Pads each word to the longest length, e.g. longest 5: "casa" & 4 spaces, cut to 5 =
+                ' "casa ".
+                PrintLine(filenumber, Str(j) & vbTab & Strings.Left(LCase(objInCoOrd.GetItem(j).Stringa) & Space(LunghezzaMaggioreStringa - 1), LunghezzaMaggioreStringa) & vbTab & objInCoOrd.GetItem(j).Occorrenze)
+            Next
+            ' Chr(13) plus PrintLine's own line end sets the total apart from the list.
+            PrintLine(filenumber, Chr(13))
+            PrintLine(filenumber, "Numero di parole totali: " & conteggio2)
+            FileClose(filenumber)
+        Finally
+            btnFileSorgente.Enabled = True
+            btnFileDestinazione.Enabled = True
+            btnGeneraFile.Enabled = True
+            btnInterrompi.Enabled = False
+            Me.ControlBox = True
+        End Try
 
         System.Diagnostics.Process.Start(txtFileDestinazione.Text)
     End Sub
