@@ -75,7 +75,7 @@ Public Class frmContaParole
         lettere(6) = "Å"
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnFileSorgente.Click
+    Private Sub btnFileSorgente_Click(sender As Object, e As EventArgs) Handles btnFileSorgente.Click
         Dim conteggio As Long
         ' Cleared first so a cancelled dialog leaves an empty name and generation is disabled.
         OpenFileDialog1.FileName = ""
@@ -84,7 +84,6 @@ Public Class frmContaParole
         txtFileSorgente.Text = OpenFileDialog1.FileName
         'prima contiamo le linee
         Dim filenumber As Integer
-        Dim stringa As String
         If OpenFileDialog1.FileName = "" Then
             btnGeneraFile.Enabled = False
         Else
@@ -99,7 +98,7 @@ Public Class frmContaParole
             'Return lines counted
             Do Until EOF(filenumber)
                 conteggio = conteggio + 1
-                stringa = LineInput(filenumber)
+                LineInput(filenumber)
             Loop
             FileClose(filenumber)
             ProgressBar1.Value = 0
@@ -108,7 +107,7 @@ Public Class frmContaParole
 
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles btnGeneraFile.Click
+    Private Sub btnGeneraFile_Click(sender As Object, e As EventArgs) Handles btnGeneraFile.Click
         ' progress bar
         btnFileSorgente.Enabled = False
         btnFileDestinazione.Enabled = False
@@ -129,7 +128,7 @@ Public Class frmContaParole
         'Return lines counted
         Dim conteggio As Long
         conteggio = 0
-        Dim conteggio2 As Long
+        Dim conteggioparole As Long
         Dim stringa As String
 
         Do Until EOF(filenumber)
@@ -165,8 +164,8 @@ Public Class frmContaParole
                     If Len(stringa) = j Then
                         objInCoOrd.NewItem(stringadaappendere)
                         stringadaappendere = ""
-                        ' conteggio2 counts every word passed to NewItem, repeats included.
-                        conteggio2 = conteggio2 + 1
+                        ' conteggioparole counts every word passed to NewItem, repeats included.
+                        conteggioparole = conteggioparole + 1
                     End If
                 Else
                     ' Any non-letter ends a word; the empty check stops repeated separators from
@@ -174,7 +173,7 @@ Public Class frmContaParole
                     If Not (stringadaappendere = "") Then
                         objInCoOrd.NewItem(stringadaappendere)
                         stringadaappendere = ""
-                        conteggio2 = conteggio2 + 1
+                        conteggioparole = conteggioparole + 1
                     End If
                 End If
             Next
@@ -205,9 +204,9 @@ Public Class frmContaParole
                 ' "casa ".
                 PrintLine(filenumber, Str(j) & vbTab & Strings.Left(LCase(objInCoOrd.GetItem(j).Stringa) & Space(LunghezzaMaggioreStringa - 1), LunghezzaMaggioreStringa) & vbTab & objInCoOrd.GetItem(j).Occorrenze)
             Next
-            ' Chr(13) plus PrintLine's own line end sets the total apart from the list.
-            PrintLine(filenumber, Chr(13))
-            PrintLine(filenumber, "Numero di parole totali: " & conteggio2)
+            ' vbCr plus PrintLine's own line end sets the total apart from the list.
+            PrintLine(filenumber, vbCr)
+            PrintLine(filenumber, "Numero di parole totali: " & conteggioparole)
             FileClose(filenumber)
         Finally
             btnFileSorgente.Enabled = True
@@ -220,7 +219,7 @@ Public Class frmContaParole
         System.Diagnostics.Process.Start(txtFileDestinazione.Text)
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles btnFileDestinazione.Click
+    Private Sub btnFileDestinazione_Click(sender As Object, e As EventArgs) Handles btnFileDestinazione.Click
         SaveFileDialog1.FileName = ""
         SaveFileDialog1.ShowDialog()
         txtFileDestinazione.Text = SaveFileDialog1.FileName
@@ -235,7 +234,7 @@ Public Class frmContaParole
         End If
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles btnInterrompi.Click
+    Private Sub btnInterrompi_Click(sender As Object, e As EventArgs) Handles btnInterrompi.Click
         FlagInterrompi = True
     End Sub
 End Class
