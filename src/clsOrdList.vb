@@ -7,8 +7,7 @@ Public Class clsOrdList
         Public Stringa As String
     End Class
 
-    Public Delegate Sub SaltoEventHandler(i As Integer)
-    Public Event Salto As SaltoEventHandler
+    Public Event Salto(i As Integer)
 
     Dim gbMatrOrd(1, 1) As TipoOrd ' gbMatrice Ordinata
     Dim gbNumElem As Long 'Num di ord in gbMatrOrd
@@ -83,17 +82,17 @@ Public Class clsOrdList
 
     Private Function PotenzaDiDueNonInferiore(Value As Long) As Integer
         Dim PD As Long = 0
-        Dim NumeroDiSalti As Integer = 0
+        Dim Esponente As Integer = 0
         Do While PD < Value
-            NumeroDiSalti += 1
-            PD = 2 ^ NumeroDiSalti
+            Esponente += 1
+            PD = 2 ^ Esponente
         Loop
-        Return NumeroDiSalti
+        Return Esponente
     End Function
 
     Private Function OrdList() As Integer
+        Dim NumOfRecord As Long
         Dim NumOfPass As Long
-        Dim NumOfElem As Long
         Dim Salto As Long
         Dim ind_sx As Long 'comincia dal primo elem
         Dim ind_sx_temp As Long
@@ -115,19 +114,18 @@ Public Class clsOrdList
         MatrOrigFileNumb(1) = FreeFile()
         FileOpen(MatrOrigFileNumb(1), MatrOrig(gbMatrice), OpenMode.Random, OpenAccess.Read, OpenShare.Shared, -1)
 
-        '**Modifica completata; cambiato modo apertura file d'appoggio.
         Dim FileCopia As Integer
         FileCopia = FreeFile()
         IO.File.Delete(MatrOrig(gbCopia))
         FileOpen(FileCopia, MatrOrig(gbCopia), OpenMode.Random, OpenAccess.Write, , -1)
 
         Do
-            NumOfPass = 0
-            NumOfElem += 1
+            NumOfRecord = 0
+            NumOfPass += 1
             ' This is the run width after this pass: 2, 4, 8 and so on. Pass 1 merges single
             ' records into pairs.
-            Salto = 2 ^ NumOfElem
-            RaiseEvent Salto(NumOfElem)
+            Salto = 2 ^ NumOfPass
+            RaiseEvent Salto(NumOfPass)
             ' An empty list still takes one block, whose missing right half ends the sort.
             For ind_sx = 1 To Math.Max(gbNumElem, 1) Step Salto
                 ind_sx_temp = ind_sx
@@ -156,11 +154,11 @@ Public Class clsOrdList
                     ' Exit For.
                     For n1 = ind_sx_temp To gbNumElem
                         Dim tempo As String
-                        ' NumOfPass is the output record number. It runs on across blocks and
+                        ' NumOfRecord is the output record number. It runs on across blocks and
                         ' restarts each pass, so every record stays inside its own block.
-                        NumOfPass += 1
+                        NumOfRecord += 1
                         FileGet(MatrOrigFileNumb(0), tempo, n1)
-                        FilePut(FileCopia, tempo, NumOfPass)
+                        FilePut(FileCopia, tempo, NumOfRecord)
                     Next
                     Exit For
                 End If
@@ -168,29 +166,29 @@ Public Class clsOrdList
                     Dim Num1, Num2 As String
                     Dim i As Long
 
-                    NumOfPass = NumOfPass + 1
+                    NumOfRecord = NumOfRecord + 1
                     FileGet(MatrOrigFileNumb(0), Num1, ind_sx_temp)
                     FileGet(MatrOrigFileNumb(1), Num2, ind_dx_temp)
                     ' Ties take the left record, so equal lines keep their input order.
                     If Num1 <= Num2 Then
-                        FilePut(FileCopia, Num1, NumOfPass)
+                        FilePut(FileCopia, Num1, NumOfRecord)
                         ind_sx_temp = ind_sx_temp + 1
                         If ind_sx_temp > ind_dx Then
                             For i = ind_dx_temp To ind_Max_dx
-                                NumOfPass = NumOfPass + 1
+                                NumOfRecord = NumOfRecord + 1
                                 FileGet(MatrOrigFileNumb(1), Num2, i)
-                                FilePut(FileCopia, Num2, NumOfPass)
+                                FilePut(FileCopia, Num2, NumOfRecord)
                             Next
                             Exit Do ' while
                         End If
                     Else
-                        FilePut(FileCopia, Num2, NumOfPass)
+                        FilePut(FileCopia, Num2, NumOfRecord)
                         ind_dx_temp = ind_dx_temp + 1
                         If ind_dx_temp > ind_Max_dx Then
                             For i = ind_sx_temp To ind_dx
-                                NumOfPass = NumOfPass + 1
+                                NumOfRecord = NumOfRecord + 1
                                 FileGet(MatrOrigFileNumb(0), Num2, i)
-                                FilePut(FileCopia, Num2, NumOfPass)
+                                FilePut(FileCopia, Num2, NumOfRecord)
                             Next
                             Exit Do ' while
                         End If
@@ -208,7 +206,7 @@ Public Class clsOrdList
                 gbCopia = 1
                 gbMatrice = 0
             End If
-            Debug.Print(NumOfElem) ' Informazione per controllo totale procedura
+            Debug.Print(NumOfPass) ' Informazione per controllo totale procedura
             Debug.Print(TimeOfDay) ' Informazione per controllo totale procedura
             Beep()
             Beep()
