@@ -12,10 +12,8 @@ Public Class clsOrdListCo
     Public Sub New()
         'qui matrice e copia sono due variabili globali
         gbCo = New Collection
-        Dim li1 As New Collection
-        Dim li2 As New Collection
-        gbCo.Add(li1)
-        gbCo.Add(li2)
+        gbCo.Add(New Collection)
+        gbCo.Add(New Collection)
         gbMatrice = 1
         gbCopia = 2
     End Sub
@@ -24,8 +22,7 @@ Public Class clsOrdListCo
         ' Clearing the list stops a new count from adding to the old items.
         gbCo(gbMatrice).clear 'serve per reimpostare ad ogni nuovo file di numeri
         For i As Long = 1 To gbNumElem
-            Dim num As New clsLong
-            gbCo(gbMatrice).add(num)
+            gbCo(gbMatrice).add(New clsLong)
         Next
     End Sub
     Default Public Property Co(ByVal Index As Long) As Long
