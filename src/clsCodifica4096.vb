@@ -38,15 +38,15 @@ Public Class clsCodifica4096
     AryDigits(64) = "-"   'IL 64 è il carattere di PAD
   End Sub
   Private Sub Load4096(ByVal D4096Ary() As String)
-    Dim im As Integer, in1 As Integer, io As Integer
+    Dim Prima As Integer, Seconda As Integer, Posizione As Integer
     Dim D64Ary(64) As String
     Load64(D64Ary)
-    For in1 = 1 To 64
-      For im = 1 To 64
+    For Prima = 1 To 64
+      For Seconda = 1 To 64
         ' Slot = 64*(first-1)+second, so "00" is slot 1 (value 0), "01" is slot 2, and "--" is
         ' slot 4096 (value 4095).
-        io = 64 * (in1 - 1) + im
-        D4096Ary(io) = D64Ary(in1) & D64Ary(im)
+        Posizione = 64 * (Prima - 1) + Seconda
+        D4096Ary(Posizione) = D64Ary(Prima) & D64Ary(Seconda)
       Next
     Next
   End Sub
@@ -66,12 +66,12 @@ Public Class clsCodifica4096
     Is4096Cif = True
   End Function
   Public Function Is4096Num(ByVal D4096Num As String) As Boolean
-    Dim ib As Long, ir As Long
+    Dim ib As Long, Lunghezza As Long
     Is4096Num = True
-    ir = Len(D4096Num)
+    Lunghezza = Len(D4096Num)
     ' Empty or odd-length text is never a valid number.
-    If D4096Num <> vbNullString And ir Mod 2 = 0 Then
-      For ib = 1 To ir - 1 Step 2
+    If D4096Num <> vbNullString And Lunghezza Mod 2 = 0 Then
+      For ib = 1 To Lunghezza - 1 Step 2
         If Not (Is4096Cif(Mid(D4096Num, ib, 2))) Then
           Is4096Num = False
           Exit Function
@@ -101,61 +101,52 @@ Public Class clsCodifica4096
         n10n4096 = r4096
     End Function
     Public Function n4096n10(ByVal D4096Value As String) As ULong
-        Dim ir1 As ULong, ir2 As ULong, ir3 As ULong
-        Dim ir As String
-        Dim ir4 As ULong
-        Dim ir5 As ULong, ir6 As ULong
-        ir1 = Len(D4096Value)
-        For ir4 = 1 To ir1 Step 2
-            ir = Mid(D4096Value, ir4, 2)
+        Dim Lunghezza As ULong, Cifra As ULong, Esponente As ULong
+        Dim Posizione As ULong
+        Dim Peso As ULong
+        Lunghezza = Len(D4096Value)
+        For Posizione = 1 To Lunghezza Step 2
             ' An unknown pair gives 0 - 1, which a ULong cannot hold, so OverflowException is
             ' thrown.
-            ir2 = Get4096Index(ir) - 1
-            ' Exponent of the pair starting at ir4: in a four-character text, ir4 = 1 gives 1 and
-            ' ir4 = 3 gives 0.
-            ir3 = ir1 / 2 - (ir4 + 1) / 2
-            ir5 = 4096 ^ ir3
-            ir6 = ir2 * ir5  'NUOVO 
-            n4096n10 = n4096n10 + ir6 'NUOVO 
+            Cifra = Get4096Index(Mid(D4096Value, Posizione, 2)) - 1
+            ' Exponent of the pair starting at Posizione: in a four-character text, Posizione = 1
+            ' gives 1 and Posizione = 3 gives 0.
+            Esponente = Lunghezza / 2 - (Posizione + 1) / 2
+            Peso = 4096 ^ Esponente
+            n4096n10 = n4096n10 + Cifra * Peso
         Next
     End Function
   Public Function CompOf4096(ByVal D4096Num As String) As String
-    Dim ib As String
     Dim ic As Long
     For ic = 1 To Len(D4096Num) Step 2
-      ib = Mid(D4096Num, ic, 2)
       ' Replaces digit value v with 4095 - v, e.g. "00" becomes "--". Applying it twice restores
       ' the text, so VisDecode undoes VisCode.
-      CompOf4096 = CompOf4096 & D4096Ary(4096 - (Get4096Index(ib) - 1))
+      CompOf4096 = CompOf4096 & D4096Ary(4096 - (Get4096Index(Mid(D4096Num, ic, 2)) - 1))
     Next
   End Function
     Public Function DecBin(ByVal DecValue As ULong) As String
-        Dim nResto As Long, nFix As ULong, nNumero As ULong
+        Dim nResto As Long, nQuoziente As ULong, nNumero As ULong
         Dim tstring As String
-        Dim ir4t As String
         nNumero = DecValue
         ' Zero yields an empty string, not "0". E.g. 6 gives "110".
         Do Until nNumero = 0
-            nFix = nNumero \ 2UL
-            nResto = nNumero - nFix * 2
+            nQuoziente = nNumero \ 2UL
+            nResto = nNumero - nQuoziente * 2
             ' LTrim drops the leading space that Str puts before non-negative numbers.
-            ir4t = LTrim(Str(nResto))
-            tstring = ir4t & tstring
-            nNumero = nFix
+            tstring = LTrim(Str(nResto)) & tstring
+            nNumero = nQuoziente
         Loop
         DecBin = tstring
-        Exit Function
     End Function
     Public Function BinDec(ByVal BinStr As String) As ULong
-    Dim ir5 As Integer, ir3 As Integer, ir4 As Integer
-    ir5 = Len(BinStr)
-        For ir3 = ir5 To 1 Step -1
+    Dim Lunghezza As Integer, Posizione As Integer, Cifra As Integer
+    Lunghezza = Len(BinStr)
+        For Posizione = Lunghezza To 1 Step -1
             ' Each character counts as its code minus 48, so only "0" and "1" act as binary
             ' digits. Empty text returns 0.
-            ir4 = Asc(Mid(BinStr, ir3, 1)) - 48
-            BinDec = BinDec + ir4 * CULng(2 ^ (ir5 - ir3))
+            Cifra = Asc(Mid(BinStr, Posizione, 1)) - 48
+            BinDec = BinDec + Cifra * CULng(2 ^ (Lunghezza - Posizione))
         Next
-        Exit Function
     End Function
   Public Sub New()
     Load4096(D4096Ary)
