@@ -218,7 +218,7 @@ Public Class clsOrdList
 
             ' The old source is deleted before it is written again, so its last records cannot stay
             ' past the end of a shorter new last record.
-            Kill(MatrOrig(gbCopia))
+            IO.File.Delete(MatrOrig(gbCopia))
             FileCopia = FreeFile()
             FileOpen(FileCopia, MatrOrig(gbCopia), OpenMode.Random, OpenAccess.Write, , -1)
         Loop
